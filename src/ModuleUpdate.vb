@@ -33,5 +33,9 @@ Module ModuleUpdate
         AutoUpdate = False
     End Sub
 
+    Function IsWebConneted(ByRef Sortie As String) As Boolean
+        Return My.Computer.Network.IsAvailable
+    End Function
+
 
 End Module
