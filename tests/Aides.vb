@@ -67,12 +67,13 @@ Module Aides
         Next
     End Sub
 
-    ''' <summary>Starts the stand-in, serving version as the program's update file, makes it the
-    ''' proxy, runs the action and gives back the requests that the stand-in logged.</summary>
-    Function AvecServeur(ByVal version As String, ByVal action As Action) As String
+    ''' <summary>Starts the stand-in, serving the program's update file, makes it the proxy,
+    ''' runs the action and gives back the requests that the stand-in logged. The action gets
+    ''' a Sub that puts the version to serve in the file.</summary>
+    Function AvecServeur(ByVal action As Action(Of Action(Of String))) As String
         Dim dossier As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(dossier & "/update")
-        IO.File.WriteAllText(dossier & "/update/" & Produit & ".txt", version)
+        Dim servir As Action(Of String) = Sub(version) IO.File.WriteAllText(dossier & "/update/" & Produit & ".txt", version)
         Dim ecoute As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         ecoute.Start()
         Dim port As Integer = CType(ecoute.LocalEndpoint, Net.IPEndPoint).Port
@@ -90,7 +91,7 @@ Module Aides
                 End Try
             Next
             Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
-            action()
+            action(servir)
         Finally
             serveur.Kill()
         End Try
