@@ -24,6 +24,12 @@ Public Class Form1
         MiseAJour()
     End Sub
 
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        'Mono does not add a NotifyIcon to components: an icon left to the finalizer blocks the exit.
+        NotifyIconNumLock.Dispose()
+        NotifyIconCapsLock.Dispose()
+    End Sub
+
     Private Sub TSMenuItemQuitter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSMenuItemQuitter.Click
         Me.Close()
     End Sub
