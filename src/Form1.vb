@@ -1,5 +1,7 @@
 Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'Mono does not add a NotifyIcon to components, and one left to the finalizer blocks the exit.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf LibererIcones
         ModuleLicence.Verification()
         ActualiserIcones()
         'Vérification silencieuse des mises à jour au démarrage.
@@ -24,8 +26,7 @@ Public Class Form1
         MiseAJour()
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        'Mono does not add a NotifyIcon to components: an icon left to the finalizer blocks the exit.
+    Private Sub LibererIcones(ByVal sender As Object, ByVal e As System.EventArgs)
         NotifyIconNumLock.Dispose()
         NotifyIconCapsLock.Dispose()
     End Sub
