@@ -10,7 +10,7 @@ Module Aides
             Return Global.VisualKeys.My.MyProject.Forms
         End Get
     End Property
-    Public Const CleEssai As String = "HKEY_CURRENT_USER\Software\Microsoft\MS\{30D970AAE034C5}"
+    Public ReadOnly CleEssai As String = "HKEY_CURRENT_USER\Software\Microsoft\MS\" & ModuleLicence.SoftKey
     ' The program's name and version, as Application gives them to the program's own code.
     Public ReadOnly Produit As String = GetType(Form1).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product
     Public ReadOnly VersionProduit As String = GetType(Form1).Assembly.GetCustomAttribute(Of AssemblyInformationalVersionAttribute)().InformationalVersion
@@ -20,7 +20,7 @@ Module Aides
     ''' their own, where Mono keeps the registry; any other HOME is refused.</summary>
     Sub ViderRegistre()
         Assert.StartsWith(IO.Path.GetTempPath().TrimEnd("/"c), Environment.GetEnvironmentVariable("HOME"))
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\MS\{30D970AAE034C5}", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\MS\" & ModuleLicence.SoftKey, False)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\AltaFen", False)
     End Sub
 
