@@ -9,7 +9,7 @@ Public Class Form1
         MiseAJour()
     End Sub
 
-    Public Sub ActualiserIcones()
+    Private Sub ActualiserIcones()
         If My.Computer.Keyboard.NumLock Then NotifyIconNumLock.Icon = My.Resources.Key_1_On Else NotifyIconNumLock.Icon = My.Resources.Key_1_Off
         If My.Computer.Keyboard.CapsLock Then NotifyIconCapsLock.Icon = My.Resources.Key_A_On Else NotifyIconCapsLock.Icon = My.Resources.Key_A_Off
     End Sub
