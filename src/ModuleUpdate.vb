@@ -19,6 +19,7 @@ Module ModuleUpdate
             Dim retour As New System.IO.StreamReader(rep.GetResponseStream)
             ' lecture du retour
             Dim resultat As String = retour.ReadToEnd()
+            retour.Close()
             rep.Close()
 
             If resultat = Application.ProductVersion Then
