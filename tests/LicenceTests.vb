@@ -9,7 +9,7 @@ Public Class LicenceTests
     Sub Demarrage_LanceLaVerificationParForm1()
         ' The real start, on a HOME of its own: My.Application, Form1, its Load, the trial counter.
         Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-        Dim valeurs As String = home & "/.mono/registry/CurrentUser/software/microsoft/ms/{30d970aae034c5}/values.xml"
+        Dim valeurs As String = home & "/.mono/registry/CurrentUser/software/microsoft/ms/" & ModuleLicence.SoftKey.ToLowerInvariant() & "/values.xml"
         Dim info As New ProcessStartInfo("mono", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "VisualKeys.exe")) With {.UseShellExecute = False}
         info.EnvironmentVariables("HOME") = home
         Using programme As Process = Process.Start(info)
